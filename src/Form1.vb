@@ -432,10 +432,11 @@ Public Class Form1
             BREAK.Enabled = False
         Else
             BREAK.Enabled = True
-            ' The value is the third character after the colon, e.g. "AMRFM:2,1" gives "1". Any
-            ' other value leaves the box as it was.
+            ' The value is the third character after the colon, e.g. "AMRFM:2,1" gives "1": 1 checks
+            ' the box and 0 clears it.
             Buffer = Mid(Buffer, InStr(Buffer, "AMRFM:") + 8, 1)
             If Buffer = "1" Then BREAK.Checked = True
+            If Buffer = "0" Then BREAK.Checked = False
         End If
 
         Status.Text = "Status: Retrieving Long-Range Connection Support Mode..."
@@ -642,19 +643,17 @@ Public Class Form1
         Status.Text = "Status: Writing AutoConnect Settings..."
         If AutoConnect.Checked = True Then
 
-            ' Control Autoconnect via SDP
-            WriteCOMData("AT*ADNRP=1,1")
-            If ErrorEvent = True Then CloseCOMPort() : Exit Sub
-
-            ' AT*ADNRP=1,1 has already been sent when this check runs, so a rejected address
-            ' leaves that setting written. Only the length is checked here; the adapter judges the
-            ' characters.
+            ' Only the length is checked here; the adapter judges the characters.
             AutoConnect_MAC.Text = Trim(AutoConnect_MAC.Text)
             If Len(AutoConnect_MAC.Text) <> 12 Then
                 Status.Text = "Status: ERROR - AutoConnect MAC Address must be exactly 12 characters 0-F"
                 CloseCOMPort()
                 Exit Sub
             End If
+
+            ' Control Autoconnect via SDP
+            WriteCOMData("AT*ADNRP=1,1")
+            If ErrorEvent = True Then CloseCOMPort() : Exit Sub
 
             ' Connected using AutoConnect to a device's MAC Address
             WriteCOMData("AT*ADWDRP=0," + AutoConnect_MAC.Text + ",2,0," + Chr(34) + Chr(34) + ",1")
@@ -1000,11 +999,11 @@ Public Class Form1
         End If
     End Sub
     ''' <summary>
-    ''' CheckedChanged fires on both check and uncheck, so this caution also shows when 230400 is
-    ''' deselected, including by code.
+    ''' CheckedChanged fires on both check and uncheck, so the caution is shown only when 230400 is
+    ''' selected.
     ''' </summary>
     Private Sub BCBaudRate_230400_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles BCBaudRate_230400.CheckedChanged
-        MessageBox.Show("Caution: Only certain RS232 devices support >115200 baud.  You may no longer be able" + Chr(13) + "to communicate with your PC or RS232 device unless the hardware supports high baud rates." + Chr(13) + "Future BlueConsole configuration may need to be done over a Bluetooth Virtual COM Port." + Chr(13) + "Only BlueConsole DB9 Adapters with LEDs support >115200 baud.")
+        If BCBaudRate_230400.Checked Then MessageBox.Show("Caution: Only certain RS232 devices support >115200 baud.  You may no longer be able" + Chr(13) + "to communicate with your PC or RS232 device unless the hardware supports high baud rates." + Chr(13) + "Future BlueConsole configuration may need to be done over a Bluetooth Virtual COM Port." + Chr(13) + "Only BlueConsole DB9 Adapters with LEDs support >115200 baud.")
     End Sub
 
 End Class
