@@ -467,7 +467,7 @@ Public Class Form1
             InactivityTimeoutValue.Text = ""
         Else
             ' Checked must be set before the text. Checking fires
-            ' InactivityTimeout_CheckStateChanged, which puts 3600 in the box, and the next line
+            ' InactivityTimeout_CheckedChanged, which puts 3600 in the box, and the next line
             ' replaces that with the value read. Swapping the two lines would show 3600.
             InactivityTimeout.Checked = True
             InactivityTimeoutValue.Text = Buffer
@@ -831,7 +831,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub InactivityTimeout_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles InactivityTimeout.CheckStateChanged
+    Private Sub InactivityTimeout_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles InactivityTimeout.CheckedChanged
         If InactivityTimeout.Checked = True Then
             ' Checking always resets the value to 3600, including when ReadSettings_Click checks
             ' the box.

@@ -82,6 +82,8 @@ Public Class Form1Tests
         Using Window As Form1 = ShowForm(Number)
             Window.ReadSettings.PerformClick()
             Assert.Equal("Status: Done.", Window.Status.Text)
+            ' The seconds box can be edited exactly when the adapter holds a timeout.
+            Assert.Equal(Window.InactivityTimeoutValue.Text <> "", Window.InactivityTimeoutValue.Enabled)
             Return Shown(Window)
         End Using
     End Function
@@ -111,6 +113,7 @@ Public Class Form1Tests
             Assert.Equal("0012F3A1B2C3", Window.MACAddress.Text)
             Assert.Equal("3.7.2 stand-in", Window.Firmware.Text.TrimEnd())
             Assert.Equal(Factory, Shown(Window))
+            Assert.False(Window.InactivityTimeoutValue.Enabled)
             Assert.Equal({"0012F3000002", "0012F3000003"}, Window.BondList.Items.Cast(Of String)())
             Assert.False(Window.SerialPort1.IsOpen)
         End Using
