@@ -553,7 +553,7 @@ Public Class Form1
             CloseCOMPort()
             Exit Sub
         End If
-        WriteCOMData("AT*AGLN=" + chr(34) + DeviceName.Text + Chr(34) + ",1")
+        WriteCOMData("AT*AGLN=" + Chr(34) + DeviceName.Text + Chr(34) + ",1")
         If ErrorEvent = True Then CloseCOMPort() : Exit Sub
 
         Status.Text = "Status: Writing PIN Code..."
@@ -588,8 +588,8 @@ Public Class Form1
         ' A Multipoint failure is not fatal: the box is disabled and the write goes on. The next
         ' Validate_Received clears ErrorEvent.
         If ErrorEvent = True Then
-            Multipoint.checked = false
-            Multipoint.enabled=false
+            Multipoint.Checked = False
+            Multipoint.Enabled = False
         End If
 
         Status.Text = "Status: Writing RS232 <BREAK> Mode..."
@@ -600,8 +600,8 @@ Public Class Form1
         End If
         ' A BREAK failure is handled the same way.
         If ErrorEvent = True Then
-            BREAK.checked = false
-            BREAK.enabled=false
+            BREAK.Checked = False
+            BREAK.Enabled = False
         End If
 
         Status.Text = "Status: Writing Long-Range Connection Mode..."
