@@ -520,16 +520,16 @@ Public Class Form1
     End Sub
 
     Private Sub RemoveBond_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveBond.Click
-        Dim MACAddress As String = BondList.Text
+        Dim BondMACAddress As String = BondList.Text
         ' The click acts only on a selected 12-character entry. Otherwise it does nothing and
         ' shows no status message.
-        If Len(MACAddress) <> 12 Then Exit Sub
+        If Len(BondMACAddress) <> 12 Then Exit Sub
         OpenCOMPort()
         If ErrorEvent = True Then CloseCOMPort() : Exit Sub
         EnterCommandMode()
         If ErrorEvent = True Then CloseCOMPort() : Exit Sub
         Status.Text = "Status: Removing Bond Entry..."
-        WriteCOMData("AT*AGUB=" + MACAddress)
+        WriteCOMData("AT*AGUB=" + BondMACAddress)
         If ErrorEvent = True Then CloseCOMPort() : Exit Sub
         ' The table is reloaded so the removed entry disappears from the list.
         ReadBondingTable()
